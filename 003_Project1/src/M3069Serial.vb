@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 ''' buffers are typed arrays the caller allocates. ATF_EE93Read is declared twice, with Byte() and
 ''' Short() buffers, so the buffer type picks the overload.
 ''' </summary>
-Module M3069Serial
+Public Module M3069Serial
     ''' <summary>
     ''' The values 1 and 2 occupy separate bits, so the two constants can be combined with Or into
     ''' one Integer without overlapping.

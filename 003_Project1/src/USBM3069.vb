@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports System.Runtime.InteropServices
 
-Module USBM3069
+Public Module USBM3069
     '=====================================================
     '
     '----- USBM3069 Dynamic Link Library external definitions -----
