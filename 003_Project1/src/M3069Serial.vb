@@ -4,7 +4,8 @@ Imports System.Runtime.InteropServices
 ''' Entry points of M3069Serial.dll. Every call takes the adapter handle hDev and returns an
 ''' Integer status. The pData and pWrite parameters marked AsAny accept any array type, while read
 ''' buffers are typed arrays the caller allocates. ATF_EE93Read is declared twice, with Byte() and
-''' Short() buffers, so the buffer type picks the overload.
+''' Short() buffers, so the buffer type picks the overload. ATF_SPIWriteRead also takes a Byte()
+''' pWrite, since Mono passes no array as AsAny.
 ''' </summary>
 Public Module M3069Serial
     ''' <summary>
@@ -117,6 +118,16 @@ Public Module M3069Serial
     Declare Function ATF_SPIWriteRead Lib "M3069Serial.dll" ( _
         ByVal hDev As Integer, _
            <MarshalAs(UnmanagedType.AsAny)> ByVal pWrite As System.Object, _
+        ByVal nWriteBits As Integer, _
+        ByVal pRead() As Byte, _
+        ByVal nReadBits As Integer, _
+        ByVal Mode As Byte _
+        ) As Integer
+
+    ' ATF_SPIWriteRead - API for SPI W/R commands, with a Byte() to write
+    Declare Function ATF_SPIWriteRead Lib "M3069Serial.dll" ( _
+        ByVal hDev As Integer, _
+        ByVal pWrite() As Byte, _
         ByVal nWriteBits As Integer, _
         ByVal pRead() As Byte, _
         ByVal nReadBits As Integer, _

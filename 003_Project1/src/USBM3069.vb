@@ -296,7 +296,14 @@ Public Module USBM3069
 
     Public Declare Function USBM_OpenByUA Lib "USBM3069.DLL" (ByVal pUA As String, ByVal nUA As Integer) As Integer
 
-    Public Declare Function USBM_Open Lib "USBM3069.DLL" (Optional ByVal pSerial As String = vbNullString) As Integer
+    ''' <summary>
+    ''' LPStr passes pSerial in one way only, so Nothing reaches the driver as a null pointer.
+    ''' USBM_Open takes it ByRef, as callers that pass a variable by reference expect.
+    ''' </summary>
+    Public Declare Function USBM_OpenX Lib "USBM3069.DLL" Alias "USBM_Open" (<MarshalAs(UnmanagedType.LPStr)> ByVal pSerial As String) As Integer
+    Public Function USBM_Open(Optional ByRef pSerial As String = vbNullString) As Integer
+        USBM_Open = USBM_OpenX(pSerial)
+    End Function
     Public Declare Function USBM_OpenByID Lib "USBM3069.DLL" (ByVal VID As Short, ByVal PID As Short, Optional ByVal pSerial As String = vbNullString) As Integer
     Public Declare Function USBM_Close Lib "USBM3069.DLL" (ByVal hDev As Integer) As Integer
 
