@@ -24,8 +24,9 @@ Public Class Sample24C02Tests
     <Fact>
     Public Sub ReadAllShowsEachByteAsTwoHexDigitsSixteenToARow()
         Board.Show(form)
+        Dim hDev = Board.DeviceOf(form)
         For i = 0 To 255
-            ATF_EE24Write(Board.DeviceOf(form), ATF_I2C_EEPROM, i, CByte(i), 1, 8)
+            ATF_EE24Write(hDev, ATF_I2C_EEPROM, i, CByte(i), 1, 8)
         Next
         form.Read.PerformClick()
         Dim rows = form.Text1.Text.Split({vbCrLf}, StringSplitOptions.None)
