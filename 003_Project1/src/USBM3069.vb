@@ -274,8 +274,8 @@ Public Module USBM3069
         ' skipped and pSerial is left unchanged.
         USBM_ListDevices = USBM_ListDevicesX(s, n)
         For i = 0 To USBM_ListDevices - 1
-            ' Entry i is read starting at character offset i * 9 of the buffer the driver filled.
-            pSerial(i) = s.Substring(i * 9)
+            ' Entry i is its own 9-character slot at offset i * 9, less the slot's null padding.
+            pSerial(i) = s.Substring(i * 9, 9).TrimEnd(vbNullChar)
         Next
     End Function
 
@@ -290,7 +290,7 @@ Public Module USBM3069
         s = New String(vbNullChar, 9 * n)
         USBM_ListDevicesByID = USBM_ListDevicesByIDX(VID, PID, s, n)
         For i = 0 To USBM_ListDevicesByID - 1
-            pSerial(i) = s.Substring(i * 9)
+            pSerial(i) = s.Substring(i * 9, 9).TrimEnd(vbNullChar)
         Next
     End Function
 
@@ -434,7 +434,7 @@ Public Module USBM3069
     ''' <summary>
     ''' These call FTD2XX.DLL directly rather than going through USBM3069.DLL.
     ''' </summary>
-    Public Declare Function FT_Purge Lib "FTD2XX.DLL" Alias "FT_Purge" (ByVal hDev As Integer, ByRef dwMask As Integer) As Integer
+    Public Declare Function FT_Purge Lib "FTD2XX.DLL" Alias "FT_Purge" (ByVal hDev As Integer, ByVal dwMask As Integer) As Integer
     Public Declare Function FT_SetTimeouts Lib "FTD2XX.DLL" Alias "FT_SetTimeouts" (ByVal hDev As Integer, ByVal dwReadTimeout As Integer, ByVal dwWriteTimeout As Integer) As Integer
     '
     '  Ver 4.1.0.0(new)
