@@ -27,8 +27,8 @@ namespace SAMPLE_AD8400
         {
             byte[] WriteData = new byte[2];                        // 2Byte 分のメモリを確保
 
-            // The timer is enabled in the designer, so ticks can arrive after a failed open; this
-            // guard skips them.
+            // The timer is enabled in the designer, so ticks can arrive after a failed open or
+            // attach; this guard skips them.
             if (g_hDev == 0)
             {
                 return;
@@ -64,6 +64,8 @@ namespace SAMPLE_AD8400
                 if (M3069Serial.ATF_SerialAttach(g_hDev) != 0)
                 {
                     Interaction.MsgBox("ATFファイルのダウンロードに失敗しました。", MsgBoxStyle.OkOnly, null);
+                    USBM3069.USBM_Close(g_hDev);
+                    g_hDev = 0;
                     return;
                 }
                 // The select line is driven high before the pin becomes an output, so it never
