@@ -23,6 +23,8 @@ Friend Class Form1
             'Serialの通信用ファームウェアをダウンロード
             If ATF_SerialAttach(g_hDev) Then
                 MsgBox("ATFファイルのダウンロードに失敗しました。", 0)
+                Call USBM_Close(g_hDev)
+                g_hDev = 0
                 Exit Sub
             End If
 

@@ -29,6 +29,8 @@ Friend Class Form1
             ' Call M3069 API of serial control
             If ATF_SerialAttach(g_hDev) Then
                 MsgBox("ATFファイルのダウンロードに失敗しました。")
+                USBM_Close(g_hDev)
+                g_hDev = 0
                 Exit Sub
             End If
 
