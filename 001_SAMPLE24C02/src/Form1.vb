@@ -95,6 +95,11 @@ Friend Class Form1
         ' Val with the "&H" prefix parses the box as hex, e.g. "1F" gives 31.
         mData = CByte(Val("&H" & WriteData.Text))
         mAddress = CShort(Val("&H" & Address.Text))
+        ' ADDR_BITS address bits reach 0 to 2 ^ ADDR_BITS - 1 only; a larger address would wrap.
+        If (mAddress And &HFFFF) >= 2 ^ ADDR_BITS Then
+            MsgBox("アドレスが範囲外です", 0)
+            Exit Sub
+        End If
         Call ATF_EE24Write(g_hDev, ic_Addr, mAddress, mData, BufByte, ADDR_BITS)
         If BufByte = 0 Then
             MsgBox("書き込みに失敗しました", 0)

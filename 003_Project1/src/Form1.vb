@@ -79,7 +79,10 @@ Friend Class Form1
             '
             'Issue Read command
             '
-            ATF_EE93Read(g_hDev, i, DataBuf, 1, ADDR_BITS)
+            If ATF_EE93Read(g_hDev, i, DataBuf, 1, ADDR_BITS) Then
+                MsgBox("読み出しに失敗しました。")
+                Exit Sub
+            End If
 
             '
             'Convert Hex format
@@ -144,6 +147,11 @@ Friend Class Form1
 
         WriteVal = Val("&H" & WriteData.Text)
         Addr = Val("&H" & Address.Text)
+        ' 6 address bits reach 0 to 3F only; a larger address would wrap onto another word.
+        If (Addr And &HFFFF) >= 2 ^ ADDR_BITS Then
+            MsgBox("アドレスが範囲外です。")
+            Exit Sub
+        End If
 
         '
         'Issue Write command
