@@ -35,7 +35,7 @@ namespace SAMPLE_AD8400
             }
             // The first byte carries the slider value without its low two bits. Example: 203 / 4 =
             // 50.75, truncated to 50 (0x32).
-            WriteData[0] = Convert.ToByte(Math.Round(Conversion.Int(System.Convert.ToDouble(Wiper.Value) / 4)));
+            WriteData[0] = Convert.ToByte(Wiper.Value / 4);
             // The low two bits move to the top of the second byte. Example: 203 & 3 = 3, and 3 *
             // 64 = 192 (0xC0).
             WriteData[1] = Convert.ToByte((Wiper.Value & 3) * 64);
@@ -70,9 +70,9 @@ namespace SAMPLE_AD8400
                 }
                 // The select line is driven high before the pin becomes an output, so it never
                 // starts low.
-                USBM3069.USBM_PortWrite8(g_hDev, 0xFFFFD3, 0x08);         // PB3(SS) アクティブ Hi
-                USBM3069.USBM_PortSetDir(g_hDev, 0xFFFFD3, 0x0B);         // PB3 を 出力に設定
-                M3069Serial.ATF_SPISetPort(g_hDev, 0xFFFFD3, 0, 0x01, 0x02, 0xFFFFD3, 0x08); // SPI Port指定,SSはFWで制御,クロック反転
+                USBM3069.USBM_PortWrite8(g_hDev, USBM3069.USBM_P4, 0x08);         // PB3(SS) アクティブ Hi
+                USBM3069.USBM_PortSetDir(g_hDev, USBM3069.USBM_P4, 0x0B);         // PB3 を 出力に設定
+                M3069Serial.ATF_SPISetPort(g_hDev, USBM3069.USBM_P4, 0, 0x01, 0x02, USBM3069.USBM_P4, 0x08); // SPI Port指定,SSはFWで制御,クロック反転
             }
             else
             {
