@@ -37,12 +37,12 @@ Friend Class Form1
             '
             'Set I/O port
             '
-            USBM_PortSetDir(g_hDev, 16777171, 11)
+            USBM_PortSetDir(g_hDev, USBM_P4, 11)
 
             '
             'Set SPI direction
             '
-            ATF_SPISetPort(g_hDev, 16777171, 0, 1, 2, 16777171, 8)
+            ATF_SPISetPort(g_hDev, USBM_P4, 0, 1, 2, USBM_P4, 8)
 
             '
             'Issue WEN command
