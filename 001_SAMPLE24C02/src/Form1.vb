@@ -29,7 +29,7 @@ Friend Class Form1
             End If
 
             'ポート指定
-            ATF_I2CSetPort(g_hDev, &HFFFFD3, 0, 1, 0)
+            ATF_I2CSetPort(g_hDev, USBM_P4, 0, 1, 0)
 
         End If
     End Sub
@@ -47,16 +47,14 @@ Friend Class Form1
         Dim data As String
         Dim value(255) As Byte ' Byte 配列
         Dim i, BufByte As Integer
-        Dim ic_Addr As Byte
 
         data = ""
         If g_hDev = 0 Then
             Exit Sub
         End If
 
-        ic_Addr = &HA0
         BufByte = 256
-        Call ATF_EE24Read(g_hDev, ic_Addr, 0, value, BufByte, ADDR_BITS)
+        Call ATF_EE24Read(g_hDev, ATF_I2C_EEPROM, 0, value, BufByte, ADDR_BITS)
         ' BufByte is the requested count going in and is checked as the count read afterward;
         ' anything short of 256 aborts before the dump.
         If BufByte < 256 Then
@@ -80,7 +78,6 @@ Friend Class Form1
     End Sub
 
     Private Sub WriteBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteBtn.Click
-        Dim ic_Addr As Byte
         Dim BufByte As Long
         Dim mAddress As Short
         Dim mData As Byte
@@ -90,7 +87,6 @@ Friend Class Form1
             Exit Sub
         End If
 
-        ic_Addr = &HA0
         BufByte = 1
         ' Val with the "&H" prefix parses the box as hex, e.g. "1F" gives 31.
         mData = CByte(Val("&H" & WriteData.Text))
@@ -100,7 +96,7 @@ Friend Class Form1
             MsgBox("アドレスが範囲外です", 0)
             Exit Sub
         End If
-        Call ATF_EE24Write(g_hDev, ic_Addr, mAddress, mData, BufByte, ADDR_BITS)
+        Call ATF_EE24Write(g_hDev, ATF_I2C_EEPROM, mAddress, mData, BufByte, ADDR_BITS)
         If BufByte = 0 Then
             MsgBox("書き込みに失敗しました", 0)
             Exit Sub
