@@ -407,7 +407,7 @@ Public Module USBM3069
     Public Declare Function USBM_DAReadStatus Lib "USBM3069.DLL" (ByVal hDev As Integer, ByVal CH As Integer, ByRef pnData As Integer) As Integer
     Public Declare Function USBM_DAStart Lib "USBM3069.DLL" (ByVal hDev As Integer, ByVal Bits As Byte) As Integer
     Public Declare Function USBM_DAStop Lib "USBM3069.DLL" (ByVal hDev As Integer, ByVal Bits As Byte) As Integer
-    Public Declare Function USBM_TCPYSetPatternCtrl Lib "USBM3069.DLL" (ByVal hDev As Integer, ByVal CH As Integer, ByVal SrcPort As Integer, ByVal DstPort As Integer, ByVal nCopy As Integer, ByVal nSrc As Integer, ByVal SrcInc As Integer, Optional ByVal Start As Integer = 0, Optional ByVal Msak As Byte = &HFFS) As Integer
+    Public Declare Function USBM_TCPYSetPatternCtrl Lib "USBM3069.DLL" (ByVal hDev As Integer, ByVal CH As Integer, ByVal SrcPort As Integer, ByVal DstPort As Integer, ByVal nCopy As Integer, ByVal nSrc As Integer, ByVal SrcInc As Integer, Optional ByVal Start As Integer = 0, Optional ByVal Mask As Byte = &HFFS) As Integer
     Public Declare Function USBM_TCPYSetTrig Lib "USBM3069.DLL" (ByVal hDev As Integer, ByVal CH As Integer, ByVal StartPC As Integer, ByVal StopPC As Integer, ByVal flgRepeat As Integer) As Integer
     Public Declare Function USBM_TCPYReadStatus Lib "USBM3069.DLL" (ByVal hDev As Integer, ByVal CH As Integer, ByRef pnCopy As Integer, ByRef pSrcPos As Integer) As Integer
     Public Declare Function USBM_TimerSetCapture Lib "USBM3069.DLL" (ByVal hDev As Integer, ByVal CH As Integer, Optional ByVal EdgeA As Byte = USBM_CAPT_RISE, Optional ByVal EdgeB As Byte = USBM_CAPT_RISE) As Integer
